@@ -1,0 +1,3 @@
+Public Class frmShowFullFilenames
+
+End Class
