@@ -76,28 +76,35 @@ Public Class Form1
                 If file.Length > g_MinVal Then
                     g_arr_Files(g_MinValIdx).g_arr_FileName = file.FullName
                     g_arr_Files(g_MinValIdx).g_arr_FileSize = CType(file.Length, Integer)
+                    ' The controls are only touched on the form's own thread. ShowItems sorts the
+                    ' slots before the rescan below, so g_MinValIdx points at the smallest slot
+                    ' as sorted.
+                    Me.Invoke(New MethodInvoker(Sub()
+                                                    Call ShowItems()
+                                                    ' The bar moves only when a file enters the list. With 50 of 200 files
+                                                    ' counted, it shows 25.
+                                                    ProgressBar1.Value = CounterOfFiles * 100 / TotalNumOfFiles
+                                                End Sub))
                     g_MinVal = g_arr_Files(1).g_arr_FileSize : g_MinValIdx = 1
 
                     ' Rescan all slots from slot 1. This sets g_MinVal to the smallest size held
-                    ' and g_MinValIdx to the first slot holding it. With slot sizes 500, 300, 900,
-                    ' a 400-byte file replaces the 300 in slot 2, and the rescan finds 400 in slot
-                    ' 2.
+                    ' and g_MinValIdx to the first slot holding it. With slot sizes 900, 500, 300,
+                    ' a 400-byte file replaces the 300 in slot 3, and the rescan finds 400 in slot
+                    ' 3.
                     For i = 2 To g_NumOfFilesToShow
                         If g_arr_Files(i).g_arr_FileSize < g_MinVal Then g_MinVal = g_arr_Files(i).g_arr_FileSize : g_MinValIdx = i
                     Next
-                    Call ShowItems()
-                    ' The bar moves only when a file enters the list. With 50 of 200 files
-                    ' counted, it shows 25.
-                    ProgressBar1.Value = CounterOfFiles * 100 / TotalNumOfFiles
                 End If
 
             Next
 
-            imgPicBox.Visible = False
-            Button2.Enabled = True
-            Button3.Enabled = False
-            ' Set to 100 at the end, because the last files scanned may not have entered the list.
-            ProgressBar1.Value = 100
+            Me.Invoke(New MethodInvoker(Sub()
+                                            imgPicBox.Visible = False
+                                            Button2.Enabled = True
+                                            Button3.Enabled = False
+                                            ' Set to 100 at the end, because the last files scanned may not have entered the list.
+                                            ProgressBar1.Value = 100
+                                        End Sub))
 
         Catch ex As Exception
         End Try

@@ -28,7 +28,7 @@ Friend Module UI
     End Sub
 
     ' Runs action; the modal dialog it opens is answered with the button of that text. Returns
-    ' the dialog's caption, or Nothing when none opened.
+    ' "caption: message" as the dialog shows it, or Nothing when none opened.
     Function Answer(button As String, action As Action) As String
         Dim caption As String = Nothing
         Using t As New Timer With {.Interval = 100}
@@ -36,7 +36,8 @@ Friend Module UI
                                    Dim dlg = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Modal)
                                    If dlg Is Nothing Then Return
                                    t.Stop()
-                                   caption = dlg.Text
+                                   Dim message = dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                   caption = dlg.Text & ": " & message?.GetValue(dlg)
                                    dlg.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
                                End Sub
             t.Start()
@@ -45,14 +46,22 @@ Friend Module UI
         Return caption
     End Function
 
-    ' A new folder holding a file of each size, named f<size>.bin.
+    ' A new folder holding a file of each size.
     Function Tree(ParamArray sizes() As Integer) As String
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
         IO.Directory.CreateDirectory(dir)
         For Each size In sizes
-            IO.File.WriteAllBytes(IO.Path.Combine(dir, "f" & size & ".bin"), New Byte(size - 1) {})
+            Put(dir, size)
         Next
         Return dir
+    End Function
+
+    ' Writes a file of that size into dir, named f<size>.bin, and returns its path.
+    Function Put(dir As String, size As Integer) As String
+        IO.Directory.CreateDirectory(dir)
+        Dim file = IO.Path.Combine(dir, "f" & size & ".bin")
+        IO.File.WriteAllBytes(file, New Byte(size - 1) {})
+        Return file
     End Function
 
     Sub Search(f As ListLargestFiles.Form1, dir As String)

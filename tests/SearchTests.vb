@@ -1,0 +1,63 @@
+Public Class SearchTests
+
+    <Fact>
+    Public Sub SearchListsTheTwentyLargestLargestFirst()
+        Dim dir = Tree(1536000), d = dir, expected As New List(Of String)
+        ' Files of 1000 to 20000 bytes, each a folder deeper, so the scan meets them smallest
+        ' first, after the big one: the order in which a stale minimum slot loses a file.
+        For size = 1000 To 20000 Step 1000
+            d = IO.Path.Combine(d, "d")
+            expected.Insert(0, Put(d, size) & "|" & (size / 1024).ToString("0.00"))
+        Next
+        Using f = Open()
+            Search(f, dir)
+            Assert.Equal({IO.Path.Combine(dir, "f1536000.bin|1500.00")}.Concat(expected.Take(19)), Rows(f))
+            Assert.Equal(100, f.ProgressBar1.Value)
+            Assert.False(f.imgPicBox.Visible)
+            Assert.False(f.Button3.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchLeavesRowsBlankAndNeverListsEmptyFiles()
+        Dim dir = Tree(0, 1024, 2048)
+        Using f = Open()
+            Search(f, dir)
+            Dim expected = {IO.Path.Combine(dir, "f2048.bin|2.00"), IO.Path.Combine(dir, "f1024.bin|1.00")}.Concat(Enumerable.Repeat("|", 18))
+            Assert.Equal(expected, Rows(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SearchRefusesAnEmptyBoxAndAMissingFolderAfterClearingTheList()
+        Dim dir = Tree(1024)
+        Using f = Open()
+            Search(f, dir)
+            f.TextBox2.Text = ""
+            Assert.Equal("Error!: Please choose a directory to search in", Answer("OK", AddressOf f.Button2.PerformClick))
+            Assert.Equal(Enumerable.Repeat("|", 20), Rows(f))
+            f.TextBox2.Text = IO.Path.Combine(dir, "missing")
+            Assert.Equal("Error!: The directory you've choosen doesn't exist.", Answer("OK", AddressOf f.Button2.PerformClick))
+            Assert.True(f.Button2.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TerminateEndsARunningSearch()
+        Using f = Open()
+            f.TextBox2.Text = Tree(Enumerable.Range(1, 200).ToArray())
+            f.Button2.PerformClick()
+            Assert.True(f.imgPicBox.Visible)
+            Assert.False(f.Button2.Enabled)
+            f.Button3.PerformClick()
+            Assert.True(f.Button2.Enabled)
+            Assert.False(f.Button3.Enabled)
+            Assert.False(f.imgPicBox.Visible)
+            ' An ended scan never reaches the end that sets the bar to 100.
+            Dim wait = Now.AddSeconds(2)
+            Pump(Function() Now > wait)
+            Assert.True(f.ProgressBar1.Value < 100)
+        End Using
+    End Sub
+
+End Class
