@@ -253,9 +253,10 @@ Public Class Form1
         ' Only works when exactly one row is selected.
         If ListView1.SelectedItems.Count = 1 Then
             txtFilename = ListView1.SelectedItems.Item(0).Text
-            ' Keeps the path up to and including the last backslash, so D:\a\b.txt gives D:\a\.
-            ' With no backslash the result is empty and nothing is opened.
-            txtFilename = Strings.Left(txtFilename, InStrRev(txtFilename, "\"))
+            ' Keeps the path up to and including the last directory separator (the backslash on
+            ' Windows), so D:\a\b.txt gives D:\a\. With no separator the result is empty and
+            ' nothing is opened.
+            txtFilename = Strings.Left(txtFilename, InStrRev(txtFilename, Path.DirectorySeparatorChar))
             ' Quotes keep a folder path with spaces as one argument to explorer.exe.
             If txtFilename.Length > 0 Then System.Diagnostics.Process.Start("explorer.exe", ControlChars.Quote & txtFilename & ControlChars.Quote)
 
