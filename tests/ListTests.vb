@@ -25,4 +25,70 @@ Public Class ListTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ChooseFolderPutsTheChosenPathInTheBox()
+        Using f = Open()
+            f.FolderBrowserDialog1.SelectedPath = dir
+            Answer("OK", AddressOf f.Button1.PerformClick)
+            Assert.Equal(dir, f.TextBox2.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClosingDuringASearchAsksAndNoKeepsTheForm()
+        Using f = Open()
+            f.TextBox2.Text = Tree(Enumerable.Range(1, 200).ToArray())
+            f.Button2.PerformClick()
+            Assert.Equal("Close confirmation: A task is running... " & vbCrLf & " Are you sure?", Answer("No", AddressOf f.Close))
+            Assert.True(f.Visible)
+            f.Button3.PerformClick()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickShowsTheSelectedFullNames()
+        Using f = Searched()
+            f.ListView1.Items(0).Selected = True
+            f.ListView1.Items(1).Selected = True
+            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ListView1, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
+            Dim shown = ListLargestFiles.My.MyProject.Forms.frmShowFullFilenames
+            Assert.True(shown.Visible)
+            Assert.Equal(large & vbCrLf & small & vbCrLf, shown.txtShowFullFilenames.Text)
+            shown.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CopyPutsTheSelectedNamesOnTheClipboard()
+        Using f = Searched()
+            f.ListView1.Items(0).Selected = True
+            f.ListView1.Items(1).Selected = True
+            f.mnuCopy.PerformClick()
+            Assert.Equal(large & vbCrLf & small & vbCrLf, Clipboard.GetText())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportTxtWritesEachRowAsNameAndSize()
+        Dim file = IO.Path.Combine(Tree(), "list.txt")
+        Using f = Searched()
+            f.dlgSaveFile.FileName = file
+            Answer("Save", AddressOf f.mnuExpTxtFile.PerformClick)
+        End Using
+        Assert.Equal({large & "  2.00", small & "  1.00"}.Concat(Enumerable.Repeat("  ", 18)), IO.File.ReadAllLines(file))
+    End Sub
+
+    <Fact>
+    Public Sub ExportHtmlWritesTheFolderAndTheRowsLargestFirst()
+        Dim file = IO.Path.Combine(Tree(), "list.html")
+        Using f = Searched()
+            f.dlgSaveHtmlFile.FileName = file
+            Answer("Save", AddressOf f.mnuExpHtmlFile.PerformClick)
+        End Using
+        Dim page = IO.File.ReadAllText(file)
+        Assert.Contains("Folder: " & dir & "</TD>", page)
+        Dim names = Text.RegularExpressions.Regex.Matches(page, "<TD align=""left"">(.*)</TD>").Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value)
+        Assert.Equal({large, small}.Concat(Enumerable.Repeat("", 18)), names)
+    End Sub
+
 End Class
