@@ -4,12 +4,6 @@ Public Class ListTests
     Private ReadOnly dir As String = Tree(1024, 2048)
     Private ReadOnly large As String = IO.Path.Combine(dir, "f2048.bin"), small As String = IO.Path.Combine(dir, "f1024.bin")
 
-    Private Function Searched() As ListLargestFiles.Form1
-        Dim f = Open()
-        Search(f, dir)
-        Return f
-    End Function
-
     <Fact>
     Public Sub OpenFolderHandsTheRowsFolderToExplorer()
         ' A recording explorer.exe first on PATH.
@@ -17,7 +11,7 @@ Public Class ListTests
         IO.File.WriteAllText(IO.Path.Combine(bin, "explorer.exe"), "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
         Process.Start("chmod", "+x " & IO.Path.Combine(bin, "explorer.exe")).WaitForExit()
         Environment.SetEnvironmentVariable("PATH", bin & IO.Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-        Using f = Searched()
+        Using f = Search(dir)
             f.ListView1.Items(1).Selected = True
             f.mnuOpenFolder.PerformClick()
             Pump(Function() IO.File.Exists(opened) AndAlso IO.File.ReadAllText(opened).Length > 0)
@@ -47,7 +41,7 @@ Public Class ListTests
 
     <Fact>
     Public Sub DoubleClickShowsTheSelectedFullNames()
-        Using f = Searched()
+        Using f = Search(dir)
             f.ListView1.Items(0).Selected = True
             f.ListView1.Items(1).Selected = True
             GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ListView1, {New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0)})
@@ -60,7 +54,7 @@ Public Class ListTests
 
     <Fact>
     Public Sub CopyPutsTheSelectedNamesOnTheClipboard()
-        Using f = Searched()
+        Using f = Search(dir)
             f.ListView1.Items(0).Selected = True
             f.ListView1.Items(1).Selected = True
             f.mnuCopy.PerformClick()
@@ -71,7 +65,7 @@ Public Class ListTests
     <Fact>
     Public Sub ExportTxtWritesEachRowAsNameAndSize()
         Dim file = IO.Path.Combine(Tree(), "list.txt")
-        Using f = Searched()
+        Using f = Search(dir)
             f.dlgSaveFile.FileName = file
             Answer("Save", AddressOf f.mnuExpTxtFile.PerformClick)
         End Using
@@ -81,7 +75,7 @@ Public Class ListTests
     <Fact>
     Public Sub ExportHtmlWritesTheFolderAndTheRowsLargestFirst()
         Dim file = IO.Path.Combine(Tree(), "list.html")
-        Using f = Searched()
+        Using f = Search(dir)
             f.dlgSaveHtmlFile.FileName = file
             Answer("Save", AddressOf f.mnuExpHtmlFile.PerformClick)
         End Using

@@ -9,8 +9,7 @@ Public Class SearchTests
             d = IO.Path.Combine(d, "d")
             expected.Insert(0, Put(d, size) & "|" & (size / 1024).ToString("0.00"))
         Next
-        Using f = Open()
-            Search(f, dir)
+        Using f = Search(dir)
             Assert.Equal({IO.Path.Combine(dir, "f1536000.bin|1500.00")}.Concat(expected.Take(19)), Rows(f))
             Assert.Equal(100, f.ProgressBar1.Value)
             Assert.False(f.imgPicBox.Visible)
@@ -21,8 +20,7 @@ Public Class SearchTests
     <Fact>
     Public Sub SearchLeavesRowsBlankAndNeverListsEmptyFiles()
         Dim dir = Tree(0, 1024, 2048)
-        Using f = Open()
-            Search(f, dir)
+        Using f = Search(dir)
             Dim expected = {IO.Path.Combine(dir, "f2048.bin|2.00"), IO.Path.Combine(dir, "f1024.bin|1.00")}.Concat(Enumerable.Repeat("|", 18))
             Assert.Equal(expected, Rows(f))
         End Using
@@ -31,8 +29,7 @@ Public Class SearchTests
     <Fact>
     Public Sub SearchRefusesAnEmptyBoxAndAMissingFolderAfterClearingTheList()
         Dim dir = Tree(1024)
-        Using f = Open()
-            Search(f, dir)
+        Using f = Search(dir)
             f.TextBox2.Text = ""
             Assert.Equal("Error!: Please choose a directory to search in", Answer("OK", AddressOf f.Button2.PerformClick))
             Assert.Equal(Enumerable.Repeat("|", 20), Rows(f))

@@ -3,12 +3,12 @@ Public Class StartTests
     <Fact>
     Public Sub StartShowsTwentyEmptyRows()
         Dim app = ListLargestFiles.My.MyProject.Application
-        Dim f As ListLargestFiles.Form1 = Nothing, title As String = Nothing, rows As String() = Nothing
+        Dim title As String = Nothing, rows As String() = Nothing
         Dim picture, terminate As Boolean
         Using t As New Timer With {.Interval = 100}
             ' Reads the main form once the program's own start shows it, then closes it.
             AddHandler t.Tick, Sub()
-                                   f = Application.OpenForms.OfType(Of ListLargestFiles.Form1).FirstOrDefault()
+                                   Dim f = Application.OpenForms.OfType(Of ListLargestFiles.Form1).FirstOrDefault()
                                    If f Is Nothing OrElse Not f.Visible Then Return
                                    t.Stop()
                                    title = f.Text : rows = UI.Rows(f)

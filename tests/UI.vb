@@ -64,10 +64,13 @@ Friend Module UI
         Return file
     End Function
 
-    Sub Search(f As ListLargestFiles.Form1, dir As String)
+    ' Opens Form1 and searches dir to the end.
+    Function Search(dir As String) As ListLargestFiles.Form1
+        Dim f = Open()
         f.TextBox2.Text = dir
         f.Button2.PerformClick()
         Pump(Function() f.Button2.Enabled)
-    End Sub
+        Return f
+    End Function
 
 End Module
