@@ -75,7 +75,7 @@ Public Class Form1
                 ' place. The new file overwrites slot g_MinValIdx.
                 If file.Length > g_MinVal Then
                     g_arr_Files(g_MinValIdx).g_arr_FileName = file.FullName
-                    g_arr_Files(g_MinValIdx).g_arr_FileSize = CType(file.Length, Integer)
+                    g_arr_Files(g_MinValIdx).g_arr_FileSize = file.Length
                     ' The controls are only touched on the form's own thread. ShowItems sorts the
                     ' slots before the rescan below, so g_MinValIdx points at the smallest slot
                     ' as sorted.
@@ -159,7 +159,7 @@ Public Class Form1
     Private Sub ShowItems()
 
         Dim i, k As Integer
-        Dim tmpVal As Integer = 0
+        Dim tmpVal As Long = 0
         Dim tmpFileName As String = ""
         Dim HowBig As Double = 0
         Dim tmpHowBig As String = ""

@@ -5,13 +5,13 @@ Module Module1
 
     Public Structure FileSlot
         Public g_arr_FileName As String
-        Public g_arr_FileSize As Integer
+        Public g_arr_FileSize As Long
     End Structure
 
     ' Slots 1 to g_NumOfFilesToShow are used; slot 0 stays empty.
     Public g_arr_Files(g_NumOfFilesToShow) As FileSlot
     ' The smallest size held in the slots and the slot that holds it.
-    Public g_MinVal As Integer
+    Public g_MinVal As Long
     Public g_MinValIdx As Integer
 
 End Module

@@ -18,10 +18,14 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub SearchLeavesRowsBlankAndNeverListsEmptyFiles()
+    Public Sub SearchListsFilesOf2GBLeavesRowsBlankAndNeverListsEmptyFiles()
         Dim dir = Tree(0, 1024, 2048)
+        ' 2 GiB, one byte past what an Integer holds; sparse, so it takes no room on disk.
+        Using big = IO.File.Create(IO.Path.Combine(dir, "big.bin"))
+            big.SetLength(2147483648L)
+        End Using
         Using f = Search(dir)
-            Dim expected = {IO.Path.Combine(dir, "f2048.bin|2.00"), IO.Path.Combine(dir, "f1024.bin|1.00")}.Concat(Enumerable.Repeat("|", 18))
+            Dim expected = {IO.Path.Combine(dir, "big.bin|2097152.00"), IO.Path.Combine(dir, "f2048.bin|2.00"), IO.Path.Combine(dir, "f1024.bin|1.00")}.Concat(Enumerable.Repeat("|", 17))
             Assert.Equal(expected, Rows(f))
         End Using
     End Sub
