@@ -106,7 +106,17 @@ Public Class Form1
                                             ProgressBar1.Value = 100
                                         End Sub))
 
+        Catch ex As ThreadAbortException
+            ' Terminate Search sets the controls back itself.
         Catch ex As Exception
+            ' The scan ends at the first error, a folder that can't be read for one: it is shown,
+            ' and the controls are set back as at the end of a scan.
+            Me.Invoke(New MethodInvoker(Sub()
+                                            imgPicBox.Visible = False
+                                            Button2.Enabled = True
+                                            Button3.Enabled = False
+                                            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error!")
+                                        End Sub))
         End Try
 
     End Sub

@@ -31,6 +31,24 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub SearchShowsAnErrorThatEndsTheScanAndSetsTheButtonsBack()
+        ' Past the longest path the system takes, a folder can't be listed. GNU mkdir -p makes
+        ' it one folder at a time.
+        Dim dir = Tree(1024)
+        Process.Start("mkdir", "-p " & dir & String.Concat(Enumerable.Repeat("/" & New String("d"c, 200), 21))).WaitForExit()
+        Using f = Open()
+            f.TextBox2.Text = dir
+            Dim shown = Answer("OK", Sub()
+                                         f.Button2.PerformClick()
+                                         Pump(Function() f.Button2.Enabled)
+                                     End Sub)
+            Assert.StartsWith("Error!: ", shown)
+            Assert.False(f.imgPicBox.Visible)
+            Assert.False(f.Button3.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SearchRefusesAnEmptyBoxAndAMissingFolderAfterClearingTheList()
         Dim dir = Tree(1024)
         Using f = Search(dir)
