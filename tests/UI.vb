@@ -64,8 +64,9 @@ Friend Module UI
         Return file
     End Function
 
-    ' Opens Form1 and searches dir to the end.
+    ' Opens Form1 and searches dir to the end. A control touched off the form's thread throws.
     Function Search(dir As String) As ListLargestFiles.Form1
+        Control.CheckForIllegalCrossThreadCalls = True
         Dim f = Open()
         f.TextBox2.Text = dir
         f.Button2.PerformClick()
