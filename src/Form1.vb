@@ -62,12 +62,13 @@ Public Class Form1
         Try
             Dim MyFolder As DirectoryInfo = New DirectoryInfo(TextBox2.Text)
 
-            ' A first full pass over the tree counts the files, so the loop below can give a
-            ' percentage.
-            Dim TotalNumOfFiles As Long = MyFolder.GetFiles("*.*", SearchOption.AllDirectories).Length
+            ' The files of the whole tree are listed once and counted, so the loop below can give
+            ' a percentage of that same list.
+            Dim AllFiles As FileInfo() = MyFolder.GetFiles("*.*", SearchOption.AllDirectories)
+            Dim TotalNumOfFiles As Long = AllFiles.Length
             Dim CounterOfFiles As Long = 0, i As Integer
 
-            For Each file As FileInfo In MyFolder.GetFiles("*.*", SearchOption.AllDirectories)
+            For Each file As FileInfo In AllFiles
                 CounterOfFiles += 1
 
                 ' Only a file strictly larger than g_MinVal enters the list, so zero-byte files
@@ -128,6 +129,8 @@ Public Class Form1
             If MessageBox.Show("A task is running... " & vbCrLf & " Are you sure?", "Close confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                 MessageBoxDefaultButton.Button2) = DialogResult.No Then e.Cancel = True
             If e.Cancel Then Exit Sub
+            ' Yes stops the scan, as Terminate Search does.
+            Call Button3_Click(sender, e)
         End If
 
         Call ShowItems()
