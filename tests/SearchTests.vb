@@ -36,12 +36,9 @@ Public Class SearchTests
         ' it one folder at a time.
         Dim dir = Tree(1024)
         Process.Start("mkdir", "-p " & dir & String.Concat(Enumerable.Repeat("/" & New String("d"c, 200), 21))).WaitForExit()
-        Using f = Open()
-            f.TextBox2.Text = dir
-            Dim shown = Answer("OK", Sub()
-                                         f.Button2.PerformClick()
-                                         Pump(Function() f.Button2.Enabled)
-                                     End Sub)
+        Dim f As ListLargestFiles.Form1 = Nothing
+        Dim shown = Answer("OK", Sub() f = Search(dir))
+        Using f
             Assert.StartsWith("Error!: ", shown)
             Assert.False(f.imgPicBox.Visible)
             Assert.False(f.Button3.Enabled)
