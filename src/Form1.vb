@@ -75,8 +75,8 @@ Public Class Form1
                 ' never do, and a file equal to the current minimum leaves the earlier one in
                 ' place. The new file overwrites slot g_MinValIdx.
                 If file.Length > g_MinVal Then
-                    g_arr_Files(g_MinValIdx).g_arr_FileName = file.FullName
-                    g_arr_Files(g_MinValIdx).g_arr_FileSize = file.Length
+                    g_arr_Files(g_MinValIdx).FileName = file.FullName
+                    g_arr_Files(g_MinValIdx).FileSize = file.Length
                     ' The controls are only touched on the form's own thread. ShowItems sorts the
                     ' slots before the rescan below, so g_MinValIdx points at the smallest slot
                     ' as sorted.
@@ -86,14 +86,14 @@ Public Class Form1
                                                     ' counted, it shows 25.
                                                     ProgressBar1.Value = CounterOfFiles * 100 / TotalNumOfFiles
                                                 End Sub))
-                    g_MinVal = g_arr_Files(1).g_arr_FileSize : g_MinValIdx = 1
+                    g_MinVal = g_arr_Files(1).FileSize : g_MinValIdx = 1
 
                     ' Rescan all slots from slot 1. This sets g_MinVal to the smallest size held
                     ' and g_MinValIdx to the first slot holding it. With slot sizes 900, 500, 300,
                     ' a 400-byte file replaces the 300 in slot 3, and the rescan finds 400 in slot
                     ' 3.
                     For i = 2 To g_NumOfFilesToShow
-                        If g_arr_Files(i).g_arr_FileSize < g_MinVal Then g_MinVal = g_arr_Files(i).g_arr_FileSize : g_MinValIdx = i
+                        If g_arr_Files(i).FileSize < g_MinVal Then g_MinVal = g_arr_Files(i).FileSize : g_MinValIdx = i
                     Next
                 End If
 
@@ -149,14 +149,14 @@ Public Class Form1
         ' Init with empty values
         For i = 1 To g_NumOfFilesToShow
 
-            g_arr_Files(i).g_arr_FileName = ""
-            g_arr_Files(i).g_arr_FileSize = 0
+            g_arr_Files(i).FileName = ""
+            g_arr_Files(i).FileSize = 0
 
-            MyListItem = Me.ListView1.Items.Insert(0, g_arr_Files(i).g_arr_FileName)    ' Add 20 rows
-            If g_arr_Files(i).g_arr_FileSize = 0 Then
+            MyListItem = Me.ListView1.Items.Insert(0, g_arr_Files(i).FileName)    ' Add 20 rows
+            If g_arr_Files(i).FileSize = 0 Then
                 MyListItem.SubItems.Add(" ")
             Else
-                MyListItem.SubItems.Add(g_arr_Files(i).g_arr_FileSize)
+                MyListItem.SubItems.Add(g_arr_Files(i).FileSize)
             End If
 
         Next
@@ -184,10 +184,10 @@ Public Class Form1
             ' small for the list size.
             For k = 1 To g_NumOfFilesToShow
 
-                If g_arr_Files(i).g_arr_FileSize > g_arr_Files(k).g_arr_FileSize Then
-                    tmpVal = g_arr_Files(i).g_arr_FileSize : tmpFileName = g_arr_Files(i).g_arr_FileName
-                    g_arr_Files(i).g_arr_FileSize = g_arr_Files(k).g_arr_FileSize : g_arr_Files(i).g_arr_FileName = g_arr_Files(k).g_arr_FileName
-                    g_arr_Files(k).g_arr_FileSize = tmpVal : g_arr_Files(k).g_arr_FileName = tmpFileName
+                If g_arr_Files(i).FileSize > g_arr_Files(k).FileSize Then
+                    tmpVal = g_arr_Files(i).FileSize : tmpFileName = g_arr_Files(i).FileName
+                    g_arr_Files(i).FileSize = g_arr_Files(k).FileSize : g_arr_Files(i).FileName = g_arr_Files(k).FileName
+                    g_arr_Files(k).FileSize = tmpVal : g_arr_Files(k).FileName = tmpFileName
                 End If
 
             Next
@@ -197,13 +197,13 @@ Public Class Form1
         For i = 1 To g_NumOfFilesToShow
             ' Slot i is shown in row i - 1 because the slots start at 1 and ListView rows start at
             ' 0. This needs the g_NumOfFilesToShow rows created in Form1_Load.
-            If String.Compare(ListView1.Items(i - 1).Text, g_arr_Files(i).g_arr_FileName) <> 0 Then
-                ListView1.Items(i - 1).Text = g_arr_Files(i).g_arr_FileName
+            If String.Compare(ListView1.Items(i - 1).Text, g_arr_Files(i).FileName) <> 0 Then
+                ListView1.Items(i - 1).Text = g_arr_Files(i).FileName
                 ' Size in kilobytes. 1536000 bytes / 1024 shows as 1500.00.
-                HowBig = g_arr_Files(i).g_arr_FileSize / 1024
+                HowBig = g_arr_Files(i).FileSize / 1024
                 tmpHowBig = HowBig.ToString("0.00")
                 ' Empty slots show a blank size instead of 0.00.
-                If g_arr_Files(i).g_arr_FileName.Length > 0 Then
+                If g_arr_Files(i).FileName.Length > 0 Then
                     ListView1.Items(i - 1).SubItems.Item(1).Text = tmpHowBig
                 Else
                     ListView1.Items(i - 1).SubItems.Item(1).Text = ""
@@ -252,8 +252,8 @@ Public Class Form1
 
         Dim i As Integer
         For i = 1 To g_NumOfFilesToShow
-            g_arr_Files(i).g_arr_FileName = ""
-            g_arr_Files(i).g_arr_FileSize = 0
+            g_arr_Files(i).FileName = ""
+            g_arr_Files(i).FileSize = 0
         Next
         g_MinVal = 0 : g_MinValIdx = 1
 
@@ -306,12 +306,12 @@ Public Class Form1
             ' File.CreateText replaces any existing file of that name.
             objWriter = File.CreateText(txtFilename)
             For i = 1 To g_NumOfFilesToShow
-                HowBig = g_arr_Files(i).g_arr_FileSize / 1024
+                HowBig = g_arr_Files(i).FileSize / 1024
                 tmpHowBig = HowBig.ToString("0.00")
 
                 ' Empty slots get a blank size, as in the list.
-                If g_arr_Files(i).g_arr_FileName.Length = 0 Then tmpHowBig = ""
-                objWriter.WriteLine(g_arr_Files(i).g_arr_FileName & "  " & tmpHowBig)
+                If g_arr_Files(i).FileName.Length = 0 Then tmpHowBig = ""
+                objWriter.WriteLine(g_arr_Files(i).FileName & "  " & tmpHowBig)
             Next
             objWriter.Close()
         End If
@@ -411,12 +411,12 @@ Public Class Form1
 
             ' Rows are written in slot order, which ShowItems left sorted largest first.
             For i = 1 To g_NumOfFilesToShow
-                HowBig = g_arr_Files(i).g_arr_FileSize / 1024
+                HowBig = g_arr_Files(i).FileSize / 1024
                 tmpHowBig = HowBig.ToString("0.00")
 
-                If g_arr_Files(i).g_arr_FileName.Length = 0 Then tmpHowBig = ""
+                If g_arr_Files(i).FileName.Length = 0 Then tmpHowBig = ""
                 objWriter.WriteLine("<TR>")
-                objWriter.WriteLine("<TD align=""left"">" & g_arr_Files(i).g_arr_FileName & "</TD>")
+                objWriter.WriteLine("<TD align=""left"">" & g_arr_Files(i).FileName & "</TD>")
                 objWriter.WriteLine("<TD align=""right"">" & tmpHowBig & "</TD>")
                 objWriter.WriteLine("</TR>")
             Next

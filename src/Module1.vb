@@ -4,8 +4,8 @@ Module Module1
     Public Const g_NumOfFilesToShow As Integer = 20
 
     Public Structure FileSlot
-        Public g_arr_FileName As String
-        Public g_arr_FileSize As Long
+        Public FileName As String
+        Public FileSize As Long
     End Structure
 
     ' Slots 1 to g_NumOfFilesToShow are used; slot 0 stays empty.
